@@ -1,0 +1,341 @@
+using System;
+using System.Collections.Generic;
+using System.Windows.Forms;
+using System.ComponentModel;
+using System.Drawing;
+using OPCClient;
+using OPCSystems;
+
+namespace Pipeline
+{
+    public class BottomLeftCornerPipeControl : UserControl
+    {
+        private PictureBox cornerPipeHorizontalPictureBox;
+        private PictureBox cornerPipeVerticalPictureBox;
+        private PictureBox pictureBox1;
+        private Timer refreshTimer;
+        private OPCSystemsComponent opcSystemsComponent1;
+        private ContextMenuStrip contextMenuStrip1;
+        private ToolStripMenuItem propertiesToolStripMenuItem;
+        private ToolStripMenuItem oPCTagConfigToolStripMenuItem;
+        private ToolStripMenuItem pipeControlConfigToolStripMenuItem;
+        private ToolStripMenuItem turnOnPipeToolStripMenuItem;
+        private ToolStripMenuItem turnOffPipeToolStripMenuItem;
+        private ToolStripMenuItem applyOPCConfigToolStripMenuItem;
+        private ToolStripMenuItem applyPipeConfigToolStripMenuItem;
+        PipelineControlConfig pipelineControlConfig;
+        OPCClient.OPCConfig opcConfig;
+        OPCClient.OPCTagConfig opcTagConfig = new OPCClient.OPCTagConfig();
+
+        private Pen pen = new Pen(Color.White);
+
+        private bool fillPipe = false;
+        private Color cornerPipeColor = Color.Empty;
+        private double cornerPipeValue = 0.0;
+
+        private System.ComponentModel.IContainer components = null;
+
+        public BottomLeftCornerPipeControl()
+        {
+            InitializeComponent();
+        }
+
+        [CategoryAttribute("Pipeline Control Properties"),
+        Description("Status of the bottom left corner pipe control")]
+        public bool FillPipe
+        {
+            get
+            {
+                return fillPipe;
+            }
+            set
+            {
+                fillPipe = value;
+                Invalidate();
+            }
+        }
+
+        [CategoryAttribute("Pipeline Control Properties"),
+        Description("Background color of the bottom left corner control")]
+        public Color BackColor1
+        {
+            get
+            {
+                return cornerPipeColor;
+            }
+            set
+            {
+                cornerPipeColor = value;
+                Invalidate();
+            }
+        }
+
+        [CategoryAttribute("Pipeline Control Properties"),
+        Description("Numeric value that is responsible for bottom left corner pipe control state. If this value is greater than 0, pipe will be filled with choosen BackColor1 property. Otherwise, pipe will be empty")]
+        public double CornerPipeValue
+        {
+            get
+            {
+                return cornerPipeValue;
+            }
+            set
+            {
+                cornerPipeValue = value;
+                Invalidate();
+            }
+        }
+
+        [CategoryAttribute("Pipeline Control Properties"),
+        Description("Property that is used for changing the visibility of the bottom left corner pipe control")]
+        public bool PipeControlVisibility
+        {
+            get { return Visible; }
+            set { Visible = value; }
+        }
+
+        [CategoryAttribute("Pipeline Control Properties"),
+       Description("Timer property that serves like a trigger for starting and stopping bottom left corner pipe control")]
+        public Timer StartStopPipeControl
+        {
+            get { return refreshTimer; }
+            set { refreshTimer = value; }
+        }
+
+        [CategoryAttribute("Pipeline Control Properties"),
+        Description("OPC tag configuration"),
+        Editor(typeof(PipelineControlOPCEditor),
+        typeof(System.Drawing.Design.UITypeEditor))]
+        public OPCClient.OPCTagConfig OpcTagConfig
+        {
+            get { return opcTagConfig; }
+            set { opcTagConfig = value; Invalidate(); }
+        }
+
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            base.OnPaint(e);
+            Brush brush;
+            Rectangle cornerPipeHorizontal = new Rectangle(9, 116, cornerPipeHorizontalPictureBox.Width, cornerPipeHorizontalPictureBox.Height);
+            Rectangle cornerPipeVertical = new Rectangle(9, 0, cornerPipeVerticalPictureBox.Width, cornerPipeVerticalPictureBox.Height);
+            e.Graphics.DrawRectangle(pen, cornerPipeHorizontal);
+            e.Graphics.DrawRectangle(pen, cornerPipeVertical);
+            if (fillPipe || CornerPipeValue > 0)
+            {
+                brush = new SolidBrush(BackColor1);
+                e.Graphics.FillRectangle(brush, cornerPipeHorizontal);
+                e.Graphics.FillRectangle(brush, cornerPipeVertical);
+            }
+            else
+            {
+                brush = new SolidBrush(Color.Empty);
+                e.Graphics.FillRectangle(brush, cornerPipeHorizontal);
+                e.Graphics.FillRectangle(brush, cornerPipeVertical);
+            }
+               
+            cornerPipeHorizontalPictureBox.Hide();
+            cornerPipeVerticalPictureBox.Hide();
+            brush.Dispose();
+        }
+
+        private void oPCTagConfigToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            opcConfig = new OPCClient.OPCConfig();
+            opcConfig.ShowDialog();
+            applyOPCConfigToolStripMenuItem.Enabled = true;
+            turnOnPipeToolStripMenuItem.Enabled = true;
+        }
+
+        private void applyOPCConfigToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            OpcTagConfig = opcConfig.opcTagConfig;
+            applyOPCConfigToolStripMenuItem.Enabled = false;
+        }
+
+        private void pipeControlConfigToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            pipelineControlConfig = new PipelineControlConfig();
+            pipelineControlConfig.ShowDialog();
+            applyPipeConfigToolStripMenuItem.Enabled = true; 
+         }
+
+        private void applyPipeConfigToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            this.BackColor1 = pipelineControlConfig.pipeColorPictureBox.BackColor;
+            this.StartStopPipeControl.Interval = pipelineControlConfig.RefreshTime;
+            applyPipeConfigToolStripMenuItem.Enabled = false;
+        }
+
+        private void turnOnPipeToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            refreshTimer.Start();
+            turnOnPipeToolStripMenuItem.Enabled = false;
+            turnOffPipeToolStripMenuItem.Enabled = true;
+        }
+
+        private void turnOffPipeToolStripMenuItem_Click(object sender, EventArgs e)
+        {
+            refreshTimer.Stop();
+            turnOnPipeToolStripMenuItem.Enabled = true;
+            turnOffPipeToolStripMenuItem.Enabled = false;
+        }
+
+        private void refreshTimer_Tick(object sender, EventArgs e)
+        {
+            CornerPipeValue = Convert.ToDouble(opcSystemsComponent1.GetTag_Parameter_Value("Value", "Value", opcTagConfig.Tag, opcTagConfig.Group,
+          opcTagConfig.Host));
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && (components != null))
+            {
+                components.Dispose();
+            }
+            base.Dispose(disposing);
+        }
+
+        private void InitializeComponent()
+        {
+            this.components = new System.ComponentModel.Container();
+            this.cornerPipeHorizontalPictureBox = new System.Windows.Forms.PictureBox();
+            this.cornerPipeVerticalPictureBox = new System.Windows.Forms.PictureBox();
+            this.pictureBox1 = new System.Windows.Forms.PictureBox();
+            this.refreshTimer = new System.Windows.Forms.Timer(this.components);
+            this.opcSystemsComponent1 = new OPCSystems.OPCSystemsComponent(this.components);
+            this.contextMenuStrip1 = new System.Windows.Forms.ContextMenuStrip(this.components);
+            this.propertiesToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
+            this.oPCTagConfigToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
+            this.pipeControlConfigToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
+            this.turnOnPipeToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
+            this.turnOffPipeToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
+            this.applyOPCConfigToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
+            this.applyPipeConfigToolStripMenuItem = new System.Windows.Forms.ToolStripMenuItem();
+            ((System.ComponentModel.ISupportInitialize)(this.cornerPipeHorizontalPictureBox)).BeginInit();
+            ((System.ComponentModel.ISupportInitialize)(this.cornerPipeVerticalPictureBox)).BeginInit();
+            ((System.ComponentModel.ISupportInitialize)(this.pictureBox1)).BeginInit();
+            this.contextMenuStrip1.SuspendLayout();
+            this.SuspendLayout();
+            // 
+            // cornerPipeHorizontalPictureBox
+            // 
+            this.cornerPipeHorizontalPictureBox.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom)
+                        | System.Windows.Forms.AnchorStyles.Left)
+                        | System.Windows.Forms.AnchorStyles.Right)));
+            this.cornerPipeHorizontalPictureBox.BackColor = System.Drawing.SystemColors.ButtonHighlight;
+            this.cornerPipeHorizontalPictureBox.Location = new System.Drawing.Point(9, 116);
+            this.cornerPipeHorizontalPictureBox.Name = "cornerPipeHorizontalPictureBox";
+            this.cornerPipeHorizontalPictureBox.Size = new System.Drawing.Size(146, 30);
+            this.cornerPipeHorizontalPictureBox.TabIndex = 0;
+            this.cornerPipeHorizontalPictureBox.TabStop = false;
+            // 
+            // cornerPipeVerticalPictureBox
+            // 
+            this.cornerPipeVerticalPictureBox.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom)
+                        | System.Windows.Forms.AnchorStyles.Left)
+                        | System.Windows.Forms.AnchorStyles.Right)));
+            this.cornerPipeVerticalPictureBox.BackColor = System.Drawing.SystemColors.ButtonHighlight;
+            this.cornerPipeVerticalPictureBox.Location = new System.Drawing.Point(9, 0);
+            this.cornerPipeVerticalPictureBox.Name = "cornerPipeVerticalPictureBox";
+            this.cornerPipeVerticalPictureBox.Size = new System.Drawing.Size(30, 146);
+            this.cornerPipeVerticalPictureBox.TabIndex = 1;
+            this.cornerPipeVerticalPictureBox.TabStop = false;
+            // 
+            // pictureBox1
+            // 
+            this.pictureBox1.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Right)));
+            this.pictureBox1.BackColor = System.Drawing.SystemColors.Control;
+            this.pictureBox1.Location = new System.Drawing.Point(48, 0);
+            this.pictureBox1.Name = "pictureBox1";
+            this.pictureBox1.Size = new System.Drawing.Size(107, 107);
+            this.pictureBox1.TabIndex = 2;
+            this.pictureBox1.TabStop = false;
+            // 
+            // refreshTimer
+            // 
+            this.refreshTimer.Tick += new System.EventHandler(this.refreshTimer_Tick);
+            // 
+            // contextMenuStrip1
+            // 
+            this.contextMenuStrip1.Items.AddRange(new System.Windows.Forms.ToolStripItem[] {
+            this.propertiesToolStripMenuItem,
+            this.turnOnPipeToolStripMenuItem,
+            this.turnOffPipeToolStripMenuItem});
+            this.contextMenuStrip1.Name = "contextMenuStrip1";
+            this.contextMenuStrip1.Size = new System.Drawing.Size(153, 92);
+            // 
+            // propertiesToolStripMenuItem
+            // 
+            this.propertiesToolStripMenuItem.DropDownItems.AddRange(new System.Windows.Forms.ToolStripItem[] {
+            this.oPCTagConfigToolStripMenuItem,
+            this.applyOPCConfigToolStripMenuItem,
+            this.pipeControlConfigToolStripMenuItem,
+            this.applyPipeConfigToolStripMenuItem});
+            this.propertiesToolStripMenuItem.Name = "propertiesToolStripMenuItem";
+            this.propertiesToolStripMenuItem.Size = new System.Drawing.Size(152, 22);
+            this.propertiesToolStripMenuItem.Text = "Properties";
+            // 
+            // oPCTagConfigToolStripMenuItem
+            // 
+            this.oPCTagConfigToolStripMenuItem.Name = "oPCTagConfigToolStripMenuItem";
+            this.oPCTagConfigToolStripMenuItem.Size = new System.Drawing.Size(179, 22);
+            this.oPCTagConfigToolStripMenuItem.Text = "OPC Tag Config";
+            this.oPCTagConfigToolStripMenuItem.Click += new System.EventHandler(this.oPCTagConfigToolStripMenuItem_Click);
+            // 
+            // pipeControlConfigToolStripMenuItem
+            // 
+            this.pipeControlConfigToolStripMenuItem.Name = "pipeControlConfigToolStripMenuItem";
+            this.pipeControlConfigToolStripMenuItem.Size = new System.Drawing.Size(179, 22);
+            this.pipeControlConfigToolStripMenuItem.Text = "Pipe Control Config";
+            this.pipeControlConfigToolStripMenuItem.Click += new System.EventHandler(this.pipeControlConfigToolStripMenuItem_Click);
+            // 
+            // turnOnPipeToolStripMenuItem
+            // 
+            this.turnOnPipeToolStripMenuItem.Name = "turnOnPipeToolStripMenuItem";
+            this.turnOnPipeToolStripMenuItem.Size = new System.Drawing.Size(152, 22);
+            this.turnOnPipeToolStripMenuItem.Text = "Turn On Pipe";
+            this.turnOnPipeToolStripMenuItem.Click += new System.EventHandler(this.turnOnPipeToolStripMenuItem_Click);
+            // 
+            // turnOffPipeToolStripMenuItem
+            // 
+            this.turnOffPipeToolStripMenuItem.Name = "turnOffPipeToolStripMenuItem";
+            this.turnOffPipeToolStripMenuItem.Size = new System.Drawing.Size(152, 22);
+            this.turnOffPipeToolStripMenuItem.Text = "Turn Off Pipe";
+            this.turnOffPipeToolStripMenuItem.Click += new System.EventHandler(this.turnOffPipeToolStripMenuItem_Click);
+            // 
+            // applyOPCConfigToolStripMenuItem
+            // 
+            this.applyOPCConfigToolStripMenuItem.Enabled = false;
+            this.applyOPCConfigToolStripMenuItem.Name = "applyOPCConfigToolStripMenuItem";
+            this.applyOPCConfigToolStripMenuItem.Size = new System.Drawing.Size(179, 22);
+            this.applyOPCConfigToolStripMenuItem.Text = "Apply OPC Config";
+            this.applyOPCConfigToolStripMenuItem.Click += new System.EventHandler(this.applyOPCConfigToolStripMenuItem_Click);
+            // 
+            // applyPipeConfigToolStripMenuItem
+            // 
+            this.applyPipeConfigToolStripMenuItem.Enabled = false;
+            this.applyPipeConfigToolStripMenuItem.Name = "applyPipeConfigToolStripMenuItem";
+            this.applyPipeConfigToolStripMenuItem.Size = new System.Drawing.Size(179, 22);
+            this.applyPipeConfigToolStripMenuItem.Text = "Apply Pipe Config";
+            this.applyPipeConfigToolStripMenuItem.Click += new System.EventHandler(this.applyPipeConfigToolStripMenuItem_Click);
+            // 
+            // BottomLeftCornerPipeControl
+            // 
+            this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
+            this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
+            this.BackColor = System.Drawing.SystemColors.ControlDark;
+            this.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch;
+            this.ContextMenuStrip = this.contextMenuStrip1;
+            this.Controls.Add(this.pictureBox1);
+            this.Controls.Add(this.cornerPipeVerticalPictureBox);
+            this.Controls.Add(this.cornerPipeHorizontalPictureBox);
+            this.Name = "BottomLeftCornerPipeControl";
+            this.Size = new System.Drawing.Size(155, 155);
+            ((System.ComponentModel.ISupportInitialize)(this.cornerPipeHorizontalPictureBox)).EndInit();
+            ((System.ComponentModel.ISupportInitialize)(this.cornerPipeVerticalPictureBox)).EndInit();
+            ((System.ComponentModel.ISupportInitialize)(this.pictureBox1)).EndInit();
+            this.contextMenuStrip1.ResumeLayout(false);
+            this.ResumeLayout(false);
+
+        }
+    }
+}
