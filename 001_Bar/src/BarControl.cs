@@ -189,7 +189,7 @@ namespace Bar
             fourthMeasureLabel.Text = "- " + Convert.ToInt32(tankCapacity*0.75);
             fifthMeasureLabel.Text = "- " + Convert.ToInt32(tankCapacity);
 
-            if (barValue > minBarValue || barValue < maxBarValue)
+            if (barValue > minBarValue && barValue < maxBarValue)
             {
                 dozvoljenaVrijednostPictureBox.Show();
                 this.nedozvoljenaVrijednostPictureBox.Hide();
