@@ -51,8 +51,8 @@ namespace OPCClient
             // If the selected node is a group, then the tags contained in that group will be 'gathered'
             else if (e.Node.Level > 0)
             {
-                // Sets the instance for the opcTag group
-                opcTagConfig.Group = e.Node.Text;
+                // Sets the instance for the opcTag group: its path below the host node
+                opcTagConfig.Group = e.Node.FullPath.Substring(e.Node.FullPath.IndexOf(opcTreeView.PathSeparator) + 1);
                 // Gets the list of tags of the selected group
                 getTags();
             }
@@ -129,7 +129,7 @@ namespace OPCClient
                 // from that root
                 child_group = child_group_temp;
                 child_node = parentNode.Nodes.Add(child_group);
-                getGroups(child_group, child_node);
+                getGroups(parentGroup == "" ? child_group : parentGroup + opcTreeView.PathSeparator + child_group, child_node);
             }
         }
 
