@@ -26,10 +26,10 @@ namespace Example
         public ExampleForm()
         {
             Text = "HMI controls";
-            ClientSize = new Size(1080, 640);
-            FlowLayoutPanel controlPanel = new FlowLayoutPanel { Location = new Point(10, 10), Size = new Size(560, 620), AutoScroll = true };
-            ListBox controlList = new ListBox { Location = new Point(580, 10), Size = new Size(200, 620) };
-            PropertyGrid propertyGrid = new PropertyGrid { Location = new Point(790, 10), Size = new Size(280, 620) };
+            ClientSize = new Size(1200, 760);
+            FlowLayoutPanel controlPanel = new FlowLayoutPanel { Location = new Point(10, 10), Size = new Size(700, 740), AutoScroll = true };
+            ListBox controlList = new ListBox { Location = new Point(720, 10), Size = new Size(190, 740) };
+            PropertyGrid propertyGrid = new PropertyGrid { Location = new Point(920, 10), Size = new Size(270, 740) };
             foreach (Control control in HmiControls)
             {
                 controlPanel.Controls.Add(control);
