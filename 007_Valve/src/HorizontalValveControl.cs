@@ -28,7 +28,7 @@ namespace Valve
 		private System.Windows.Forms.ToolStripMenuItem applyOPCConfigToolStripMenuItem;
 		private System.Windows.Forms.ToolStripMenuItem applyValveConfigToolStripMenuItem;
 		private OPCClient.OPCConfig opcConfig;
-		private ValveControlConfig valveControlConfig;
+		private Pump.PumpControlConfig valveControlConfig;
 		private bool openValve = false;
 		private double valveValue = 0.0;
 		private double valveLimitValue = 0.0;
@@ -138,7 +138,7 @@ namespace Valve
 		/// </summary>
 		[Category("Valve Control Properties"), 
 		Description("OPC tag configuration"), 
-		Editor(typeof(ValveControlOPCEditor), typeof(System.Drawing.Design.UITypeEditor))]
+		Editor(typeof(Pump.PumpControlOPCEditor), typeof(System.Drawing.Design.UITypeEditor))]
 		public OPCClient.OPCTagConfig OpcTagConfig
 		{
 			set
@@ -206,7 +206,7 @@ namespace Valve
 		/// <param name="e">EventArgs object</param>
 		private void valveControlConfigToolStripMenuItem_Click(object sender, System.EventArgs e)
 		{
-			valveControlConfig = new ValveControlConfig();
+			valveControlConfig = new Pump.PumpControlConfig();
 			valveControlConfig.ShowDialog();
 			applyValveConfigToolStripMenuItem.Enabled = true;
 		}

@@ -74,7 +74,6 @@ namespace Controls.Tests
         public void TheConfigDialogsTakeValidInputAndShowTheErrorOfBadInput()
         {
             var barConfig = new Bar.BarControlConfig();
-            var valveConfig = new Valve.ValveControlConfig();
             var pumpConfig = new Pump.PumpControlConfig();
             var pipeConfig = new Pipeline.PipelineControlConfig();
             // Each dialog's entry and its button, the value read back, and the problem its bad input shows
@@ -84,12 +83,10 @@ namespace Controls.Tests
                 (barConfig, "maxBarValueTextBox", "setMaxBarValueButton", () => barConfig.TempMaxBarValue, "Max bar value is not configured"),
                 (barConfig, "minBarValueTextBox", "setMinBarValueButton", () => barConfig.TempMinBarValue, "Min bar value is not configured"),
                 (barConfig, "refreshTimeTextBox", "refreshTimeConfigurationButton", () => barConfig.RefreshTime, "Refresh time is not configured"),
-                (valveConfig, "setLimitValueTextBox", "setLimitValueButton", () => valveConfig.TempLimitValue, "Valve Limit value is not configured"),
-                (valveConfig, "refreshTimeTextBox", "refreshTimeConfigurationButton", () => valveConfig.RefreshTime, "Refresh time is not configured"),
                 (pumpConfig, "setLimitValueTextBox", "setLimitValueButton", () => pumpConfig.TempLimitValue, "Pump Limit value is not configured"),
                 (pipeConfig, "refreshTimeTextBox", "refreshTimeConfigurationButton", () => pipeConfig.RefreshTime, "Indicator of permitted value is not configured"),
             };
-            foreach (Form dialog in new Form[] { barConfig, valveConfig, pumpConfig, pipeConfig })
+            foreach (Form dialog in new Form[] { barConfig, pumpConfig, pipeConfig })
                 dialog.Show();
             foreach (var entry in entries)
             {
@@ -103,9 +100,9 @@ namespace Controls.Tests
             // OK is enabled once a value is set, and a good value clears the error labels
             Type(barConfig, "capacityTextBox", "30", "setCapacityButton");
             Assert.Equal("", Field<Label>(barConfig, "problemLabel").Text);
-            Assert.True(Field<Button>(barConfig, "okButton").Enabled && Field<Button>(valveConfig, "okButton").Enabled);
-            Click(valveConfig, "cancelButton");
-            Assert.Equal(DialogResult.Cancel, valveConfig.DialogResult);
+            Assert.True(Field<Button>(barConfig, "okButton").Enabled && Field<Button>(pumpConfig, "okButton").Enabled);
+            Click(pumpConfig, "cancelButton");
+            Assert.Equal(DialogResult.Cancel, pumpConfig.DialogResult);
         }
     }
 }

@@ -43,7 +43,7 @@ namespace Controls.Tests
             Click(valve, "applyOPCConfigToolStripMenuItem");
             Assert.Equal("Tank1", valve.OpcTagConfig.Tag);
 
-            OnDialog<ValveControlConfig>(dialog =>
+            OnDialog<Pump.PumpControlConfig>(dialog =>
             {
                 Type(dialog, "setLimitValueTextBox", "25", "setLimitValueButton");
                 Type(dialog, "refreshTimeTextBox", "40", "refreshTimeConfigurationButton");
