@@ -24,6 +24,8 @@ Module ModuleNetworkConnect
                 TcpFormatter.TypeFilterLevel = TypeFilterLevel.Full
                 TcpProperties = New Hashtable
                 TcpProperties.Add("port", 0)
+                ' the service's calls back are taken from this machine only
+                TcpProperties.Add("rejectRemoteRequests", True)
                 m_Channel = New TcpChannel(TcpProperties, Nothing, TcpFormatter)
             Catch ex As Exception
             End Try

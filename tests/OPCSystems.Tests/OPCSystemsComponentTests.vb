@@ -25,6 +25,9 @@ Public Class OPCSystemsComponentTests
     <Fact>
     Public Sub VersionAndRuntime()
         Assert.Equal(12, Component.GetVersion())
+        ' The channel that takes the service's calls back listens on this machine only
+        Dim oChannel = CType(System.Runtime.Remoting.Channels.ChannelServices.GetChannel("tcp"), System.Runtime.Remoting.Channels.Tcp.TcpChannel)
+        Assert.All(CType(oChannel.ChannelData, System.Runtime.Remoting.Channels.ChannelDataStore).ChannelUris, Sub(u) Assert.StartsWith("tcp://127.0.0.1:", u))
         Assert.Equal(0, Component.InRuntime())
         Component.StartRuntime()
         Assert.Equal(1, Component.InRuntime(""))
