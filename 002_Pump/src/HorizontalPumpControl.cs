@@ -91,7 +91,7 @@ namespace Pump
         public System.Windows.Forms.Timer StartStopHorizontalPumpControl
         {
             get { return refreshTimer; }
-            set { refreshTimer = value; }
+            set { refreshTimer.Tick -= refreshTimer_Tick; refreshTimer = value; refreshTimer.Tick += refreshTimer_Tick; }
         }
 
         [Description("OPC tag configuration"), Editor(typeof(PumpControlOPCEditor), typeof(System.Drawing.Design.UITypeEditor)), Category("Pump Control Properties")]
@@ -280,6 +280,7 @@ namespace Pump
         {
             opcConfig = new OPCClient.OPCConfig();
             opcConfig.ShowDialog();
+            opcConfig.Dispose();
             applyOPCConfigToolStripMenuItem.Enabled = true;
             turnOnPumpToolStripMenuItem.Enabled = true;
         }
@@ -294,6 +295,7 @@ namespace Pump
         {
             pumpControlConfig = new PumpControlConfig();
             pumpControlConfig.ShowDialog();
+            pumpControlConfig.Dispose();
             applyPumpConfigToolStripMenuItem.Enabled = true;
         }
 
@@ -316,6 +318,8 @@ namespace Pump
             refreshTimer.Stop();
             turnOnPumpToolStripMenuItem.Enabled = true;
             turnOffPumpToolStripMenuItem.Enabled = false;
+            startPump = false;
+            pumpValue = pumpLimitValue;
             horizontalPumpStartPictureBox.Hide();
             horizontalPumpStopPictureBox.Show();
         }
@@ -343,6 +347,7 @@ namespace Pump
         private void horizontalPumpStartPictureBox_Click(object sender, EventArgs e)
         {
             startPump = false;
+            pumpValue = pumpLimitValue;
             horizontalPumpStopPictureBox.Show();
             horizontalPumpStartPictureBox.Hide();
             try

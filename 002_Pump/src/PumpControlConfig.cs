@@ -46,7 +46,7 @@ namespace Pump
 				okButton.Enabled=true;
 				RemoveErrorDescriptionText();
 			}
-			catch(FormatException ex)
+			catch(Exception ex)
 			{
 				problemLabel.Text="Pump Limit value is not configured";
 				ex=new FormatException("Pump Limit value is not entered in a correct format");
@@ -60,7 +60,7 @@ namespace Pump
 			{
 				RefreshTime=int.Parse(refreshTimeTextBox.Text);
 			}
-			catch(FormatException ex)
+			catch(Exception ex)
 			{
 				problemLabel.Text="Indicator of permitted value is not configured";
 				ex=new FormatException("Refresh time value is not entered in a correct format");

@@ -22,6 +22,7 @@ namespace Pump
 				{
 					OPCConfig opcConfig=new OPCConfig();					
 					opcConfig.opcTagConfig=(OPCTagConfig)value;					
+					using (opcConfig)
 					if (edSvc.ShowDialog(opcConfig)==DialogResult.OK)			
 					{
 						return opcConfig.opcTagConfig;

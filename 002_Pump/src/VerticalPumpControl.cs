@@ -237,7 +237,7 @@ namespace Pump
 		[Category("Pump Control Properties")]
 		[Description("Timer property that serves like a trigger for starting and stopping vertical pump control")]
 		public Timer StartStopVerticalPumpControl
-		{ get {return refreshTimer;} set {refreshTimer=value;}}
+		{ get {return refreshTimer;} set {refreshTimer.Tick-=refreshTimer_Tick; refreshTimer=value; refreshTimer.Tick+=refreshTimer_Tick;}}
 		[Category("Pump Control Properties")]
 		[Description("OPC tag configuration")]
 		[Editor(typeof(PumpControlOPCEditor),typeof(UITypeEditor))]
@@ -264,6 +264,7 @@ namespace Pump
 			opcConfig= new OPCConfig();
 			
 			opcConfig.ShowDialog();
+			opcConfig.Dispose();
 			applyOPCConfigToolStripMenuItem.Enabled=true;
 			this.turnOnPumpToolStripMenuItem.Enabled=true;			
 		}
@@ -280,6 +281,7 @@ namespace Pump
 		{
 			pumpControlConfig= new PumpControlConfig();
 			pumpControlConfig.ShowDialog();
+			pumpControlConfig.Dispose();
 			applyPumpConfigToolStripMenuItem.Enabled=true;			
 		}
 
@@ -304,6 +306,8 @@ namespace Pump
 			refreshTimer.Stop();
 			turnOnPumpToolStripMenuItem.Enabled=true;
 			turnOffPumpToolStripMenuItem.Enabled=false;
+			startPump=false;
+			pumpValue=pumpLimitValue;
 			verticalPumpStartPictureBox.Hide();
 			verticalPumpStopPictureBox.Show();
 		}
@@ -335,6 +339,7 @@ namespace Pump
 		private void verticalPumpStartPictureBox_Click(object sender, System.EventArgs e)
 		{
 			this.startPump=false;
+			this.pumpValue=this.pumpLimitValue;
 			verticalPumpStopPictureBox.Show();
 			verticalPumpStartPictureBox.Hide();
 			try

@@ -71,12 +71,13 @@ namespace Controls.Tests
                 Assert.Equal(50.0, pump.PumpLimitValue);
 
                 Click(pump, "turnOnPumpToolStripMenuItem");
-                Component.SetTag_Parameter_Value("Value", "Value", 80, "Pump1", @"Plant\Area");
-                Assert.True(WaitFor(() => pump.PumpValue == 80 && Running(pump)));
                 Component.SetTag_Parameter_Value("Value", "Value", 20, "Pump1", @"Plant\Area");
                 Assert.True(WaitFor(() => pump.PumpValue == 20 && !Running(pump)));
+                Component.SetTag_Parameter_Value("Value", "Value", 80, "Pump1", @"Plant\Area");
+                Assert.True(WaitFor(() => pump.PumpValue == 80 && Running(pump)));
+                // Turned off, the pump stays stopped when it is painted again, whatever value was read last
                 Click(pump, "turnOffPumpToolStripMenuItem");
-                Assert.False(Field<Timer>(pump, "refreshTimer").Enabled);
+                Assert.False(Field<Timer>(pump, "refreshTimer").Enabled || Running(pump));
 
                 Click(pump, "turnOnPumpToolStripMenuItem");
                 Click(pump, "applyManualControlToolStripMenuItem1");
