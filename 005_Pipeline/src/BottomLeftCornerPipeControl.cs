@@ -98,7 +98,7 @@ namespace Pipeline
         public Timer StartStopPipeControl
         {
             get { return refreshTimer; }
-            set { refreshTimer = value; }
+            set { refreshTimer.Tick -= refreshTimer_Tick; refreshTimer = value; refreshTimer.Tick += refreshTimer_Tick; }
         }
 
         [CategoryAttribute("Pipeline Control Properties"),
@@ -141,6 +141,7 @@ namespace Pipeline
         {
             opcConfig = new OPCClient.OPCConfig();
             opcConfig.ShowDialog();
+            opcConfig.Dispose();
             applyOPCConfigToolStripMenuItem.Enabled = true;
             turnOnPipeToolStripMenuItem.Enabled = true;
         }
@@ -155,6 +156,7 @@ namespace Pipeline
         {
             pipelineControlConfig = new PipelineControlConfig();
             pipelineControlConfig.ShowDialog();
+            pipelineControlConfig.Dispose();
             applyPipeConfigToolStripMenuItem.Enabled = true; 
          }
 
@@ -190,6 +192,7 @@ namespace Pipeline
             if (disposing && (components != null))
             {
                 components.Dispose();
+                pen.Dispose();
             }
             base.Dispose(disposing);
         }

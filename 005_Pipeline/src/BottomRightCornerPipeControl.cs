@@ -85,7 +85,7 @@ namespace Pipeline
         public System.Windows.Forms.Timer StartStopPipeControl
         {
             get { return this.refreshTimer; }
-            set { this.refreshTimer = value; }
+            set { this.refreshTimer.Tick -= refreshTimer_Tick; this.refreshTimer = value; this.refreshTimer.Tick += refreshTimer_Tick; }
         }
 
         [Category("Pipeline Control Properties"), Description("OPC tag configuration")]
@@ -141,6 +141,7 @@ namespace Pipeline
         {
             this.opcConfig = new OPCConfig();
             this.opcConfig.ShowDialog();
+            this.opcConfig.Dispose();
             this.applyOPCConfigToolStripMenuItem.Enabled = true;
             this.turnOnPipeToolStripMenuItem.Enabled = true;
         }
@@ -155,6 +156,7 @@ namespace Pipeline
         {
             this.pipelineControlConfig = new PipelineControlConfig();
             this.pipelineControlConfig.ShowDialog();
+            this.pipelineControlConfig.Dispose();
             this.applyPipeConfigToolStripMenuItem.Enabled = true;
         }
 
@@ -190,6 +192,7 @@ namespace Pipeline
             if (disposing && (components != null))
             {
                 components.Dispose();
+                pen.Dispose();
             }
             base.Dispose(disposing);
         }

@@ -98,7 +98,7 @@ namespace Pipeline
         public Timer StartStopPipeControl
         {
             get { return refreshTimer; }
-            set { refreshTimer = value; }
+            set { refreshTimer.Tick -= refreshTimer_Tick; refreshTimer = value; refreshTimer.Tick += refreshTimer_Tick; }
         }
 
         [CategoryAttribute("Pipeline Control Properties"),
@@ -136,6 +136,7 @@ namespace Pipeline
         {
             opcConfig = new OPCClient.OPCConfig();
             opcConfig.ShowDialog();
+            opcConfig.Dispose();
             applyOPCConfigToolStripMenuItem.Enabled = true;
             turnOnPipeToolStripMenuItem.Enabled = true;
         }
@@ -150,6 +151,7 @@ namespace Pipeline
         {
             pipelineControlConfig = new PipelineControlConfig();
             pipelineControlConfig.ShowDialog();
+            pipelineControlConfig.Dispose();
             applyPipeConfigToolStripMenuItem.Enabled = true; 
          }
 
@@ -185,6 +187,7 @@ namespace Pipeline
             if (disposing && (components != null))
             {
                 components.Dispose();
+                pen.Dispose();
             }
             base.Dispose(disposing);
         }

@@ -19,7 +19,8 @@ namespace Pipeline
 
         private void choosePipeColorButton1_Click(object sender, EventArgs e)
         {
-            colorDialog1.ShowDialog();
+            if (colorDialog1.ShowDialog() != DialogResult.OK)
+                return;
             pipeColorPictureBox.BackColor = colorDialog1.Color;
             okButton.Enabled = true;
         }
@@ -30,7 +31,7 @@ namespace Pipeline
             {
                 RefreshTime = Int32.Parse(refreshTimeTextBox.Text);
             }
-            catch (FormatException)
+            catch (Exception)
             {
                 this.problemLabel.Text = "Indicator of permitted value is not configured";
                 this.causeOfProblemLabel.Text = "Refresh time value is not entered in a correct format";

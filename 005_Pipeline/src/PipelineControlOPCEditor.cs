@@ -25,6 +25,7 @@ namespace Pipeline
                     OPCConfig opcConfig = new OPCConfig();
                     opcConfig.opcTagConfig = (OPCTagConfig)value;
 
+                    using (opcConfig)
                     if (editorService.ShowDialog(opcConfig) == DialogResult.OK)
                         return opcConfig.opcTagConfig;
                 }

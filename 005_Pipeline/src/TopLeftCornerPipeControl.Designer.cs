@@ -31,6 +31,7 @@ namespace Pipeline
             if (disposing && (components != null))
             {
                 components.Dispose();
+                pen.Dispose();
             }
             base.Dispose(disposing);
         }

@@ -55,7 +55,7 @@ namespace Pipeline
         public Timer StartStopPipeControl
         {
             get { return refreshTimer; }
-            set { refreshTimer = value; }
+            set { refreshTimer.Tick -= refreshTimer_Tick; refreshTimer = value; refreshTimer.Tick += refreshTimer_Tick; }
         }
          
         [Category("Pipeline Control Properties"),
@@ -109,6 +109,7 @@ namespace Pipeline
         {
             opcConfig = new OPCConfig();
             opcConfig.ShowDialog();
+            opcConfig.Dispose();
             this.applyOPCConfigToolStripMenuItem.Enabled = true;
             this.turnOnPipeToolStripMenuItem.Enabled = true;
         }
@@ -123,6 +124,7 @@ namespace Pipeline
         {
             pipelineControlConfig = new PipelineControlConfig();
             pipelineControlConfig.ShowDialog();
+            pipelineControlConfig.Dispose();
             this.applyPipeConfigToolStripMenuItem.Enabled = true;
         }
 

@@ -83,7 +83,7 @@ namespace Pipeline
         public System.Windows.Forms.Timer StartStopPipeControl
         {
             get { return this.refreshTimer; }
-            set { this.refreshTimer = value; }
+            set { this.refreshTimer.Tick -= refreshTimer_Tick; this.refreshTimer = value; this.refreshTimer.Tick += refreshTimer_Tick; }
         }
 
         [Category("Pipeline Control Properties"), Description("OPC tag configuration")]
@@ -138,6 +138,7 @@ namespace Pipeline
         {
             this.opcConfig = new OPCConfig();
             this.opcConfig.ShowDialog();
+            this.opcConfig.Dispose();
             this.applyOPCConfigToolStripMenuItem.Enabled = true;
             this.turnOnPipeToolStripMenuItem.Enabled = true;
         }
@@ -152,6 +153,7 @@ namespace Pipeline
         {
             this.pipelineControlConfig = new PipelineControlConfig();
             this.pipelineControlConfig.ShowDialog();
+            this.pipelineControlConfig.Dispose();
             this.applyPipeConfigToolStripMenuItem.Enabled = true;
         }
 
@@ -187,6 +189,7 @@ namespace Pipeline
             if (disposing && (components != null))
             {
                 components.Dispose();
+                pen.Dispose();
             }
             base.Dispose(disposing);
         }

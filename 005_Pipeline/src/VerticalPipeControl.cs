@@ -70,7 +70,7 @@ namespace Pipeline
         public Timer StartStopPipeControl
         {
             get { return this.refreshTimer; }
-            set { refreshTimer = value; }
+            set { refreshTimer.Tick -= refreshTimer_Tick; refreshTimer = value; refreshTimer.Tick += refreshTimer_Tick; }
         }
         
         [Category("Pipeline Control Properties")]
@@ -110,6 +110,7 @@ namespace Pipeline
         {
             opcConfig = new OPCConfig();
             opcConfig.ShowDialog();            
+            opcConfig.Dispose();
             this.applyOPCConfigToolStripMenuItem.Enabled = true;
             this.turnOnPipeToolStripMenuItem.Enabled = true;
         }
@@ -126,6 +127,7 @@ namespace Pipeline
         {
             pipelineControlConfig = new PipelineControlConfig();
             pipelineControlConfig.ShowDialog();            
+            pipelineControlConfig.Dispose();
             this.applyPipeConfigToolStripMenuItem.Enabled = true;
         }
 

@@ -77,6 +77,12 @@ namespace Controls.Tests
                 Click(pipe, "turnOffPipeToolStripMenuItem");
                 Component.SetTag_Parameter_Value("Value", "Value", 0, "Pump1", @"Plant\Area");
                 Assert.False(WaitFor(() => PipeValue(pipe) == 0, 400));
+
+                // Another timer given to the pipe drives it in place of its own
+                pipe.StartStopPipeControl = new Timer { Interval = 40 };
+                Click(pipe, "turnOnPipeToolStripMenuItem");
+                Assert.True(WaitFor(() => PipeValue(pipe) == 0 && !Filled(pipe)));
+                Click(pipe, "turnOffPipeToolStripMenuItem");
             }
         }
     }
