@@ -151,7 +151,7 @@ namespace Bar
         public Timer StartStopBarControl
         {
             get { return this.refreshTimer; }
-            set { this.refreshTimer = value; }
+            set { this.refreshTimer.Tick -= refreshTimer_Tick; this.refreshTimer = value; this.refreshTimer.Tick += refreshTimer_Tick; }
         }
 
         [CategoryAttribute("Bar Control Properties"),
@@ -216,6 +216,8 @@ namespace Bar
                 ocf = new OverflowException(); 
             }
             barPictureBox.Hide();
+            backBrush.Dispose();
+            forBrush.Dispose();
         }
         #endregion
 
@@ -226,6 +228,7 @@ namespace Bar
         {
             this.opcConfig = new OPCConfig();
             this.opcConfig.ShowDialog();
+            this.opcConfig.Dispose();
             
             this.applyOPCConfigToolStripMenuItem.Enabled = true;
             this.turnOnBarGraphToolStripMenuItem.Enabled = true;
@@ -241,6 +244,7 @@ namespace Bar
         {
             this.barControlConfig = new BarControlConfig();
             this.barControlConfig.ShowDialog();
+            this.barControlConfig.Dispose();
             
             this.applyBarConfigToolStripMenuItem.Enabled = true;
 
@@ -303,6 +307,7 @@ namespace Bar
                     OPCConfig bcf = new OPCConfig();
                     bcf.opcTagConfig = (OPCTagConfig)value;
                     
+                    using (bcf)
                     if (svc.ShowDialog(bcf) == DialogResult.OK)
                     {
                         return bcf.opcTagConfig;

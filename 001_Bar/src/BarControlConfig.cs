@@ -40,14 +40,16 @@ namespace Bar
 
         private void chooseBackgroundColorButton_Click(object sender, EventArgs e)
         {
-            colorDialog1.ShowDialog();
+            if (colorDialog1.ShowDialog() != DialogResult.OK)
+                return;
             backgroundColorPictureBox.BackColor = colorDialog1.Color;
             okButton.Enabled = true;
         }
 
         private void chooseBarColorButton_Click(object sender, EventArgs e)
         {
-            colorDialog1.ShowDialog();
+            if (colorDialog1.ShowDialog() != DialogResult.OK)
+                return;
             barColorPictureBox.BackColor = colorDialog1.Color;
             okButton.Enabled = true;
         }
@@ -77,7 +79,7 @@ namespace Bar
                 RemoveErrorDescriptionText();
                 return value;
             }
-            catch (FormatException)
+            catch (Exception)
             {
                 problemLabel.Text = valueName + " is not configured";
                 causeOfProblemLabel.Text = valueName + " is not entered in a correct format";
@@ -91,7 +93,7 @@ namespace Bar
             {
                 RefreshTime = Int32.Parse(refreshTimeTextBox.Text);
             }
-            catch (FormatException)
+            catch (Exception)
             {
                 problemLabel.Text = "Refresh time is not configured";
                 causeOfProblemLabel.Text = "Refresh time value is not entered in a correct format";
