@@ -125,7 +125,9 @@ namespace Valve
 		{
 			set
 			{
+				this.refreshTimer.Tick -= refreshTimer_Tick;
 				this.refreshTimer = value;
+				this.refreshTimer.Tick += refreshTimer_Tick;
 			}
 			get
 			{
@@ -182,6 +184,7 @@ namespace Valve
 			
 			opcConfig = new OPCClient.OPCConfig();
 			opcConfig.ShowDialog();
+			opcConfig.Dispose();
 			applyOPCConfigToolStripMenuItem.Enabled = true;
 			turnOnValveToolStripMenuItem.Enabled = true;
 		}
@@ -208,6 +211,7 @@ namespace Valve
 		{
 			valveControlConfig = new Pump.PumpControlConfig();
 			valveControlConfig.ShowDialog();
+			valveControlConfig.Dispose();
 			applyValveConfigToolStripMenuItem.Enabled = true;
 		}
 
@@ -245,6 +249,8 @@ namespace Valve
 			refreshTimer.Stop();
 			turnOnValveToolStripMenuItem.Enabled = true;
 			turnOffValveToolStripMenuItem.Enabled = false;
+			openValve = false;
+			valveValue = valveLimitValue;
 			
 			horizontalValveStopPictureBox.Show();
 			horizontalValveStartPictureBox.Hide();
@@ -281,6 +287,7 @@ namespace Valve
 		private void horizontalValveStartPictureBox_Click(object sender, System.EventArgs e)
 		{
 			openValve = false;
+			valveValue = valveLimitValue;
 			horizontalValveStopPictureBox.Show();
 			horizontalValveStartPictureBox.Hide();
 		}
@@ -292,7 +299,7 @@ namespace Valve
 		/// <param name="e">EventArgs object</param>
 		private void applyManualControlToolStripMenuItem_Click(object sender, System.EventArgs e)
 		{
-			refreshTimer.Dispose();
+			refreshTimer.Enabled = false;
 			applyOPCConfigToolStripMenuItem.Enabled = false;
 			applyValveConfigToolStripMenuItem.Enabled = false;
 			turnOnValveToolStripMenuItem.Enabled = false;

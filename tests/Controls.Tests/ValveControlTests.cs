@@ -57,15 +57,28 @@ namespace Controls.Tests
             Assert.True(WaitFor(() => valve.ValveValue == 30 && Open()));
             Component.SetTag_Parameter_Value("Value", "Value", 20, "Tank1", "Plant");
             Assert.True(WaitFor(() => valve.ValveValue == 20 && !Open()));
-            Click(valve, "turnOffValveToolStripMenuItem");
             Component.SetTag_Parameter_Value("Value", "Value", 60, "Tank1", "Plant");
-            Assert.False(WaitFor(() => valve.ValveValue == 60, 400));
+            Assert.True(WaitFor(() => valve.ValveValue == 60 && Open()));
+            // Turned off, the valve stays closed when it is painted again, whatever value was read last
+            Click(valve, "turnOffValveToolStripMenuItem");
+            Assert.False(Open());
+            Component.SetTag_Parameter_Value("Value", "Value", 70, "Tank1", "Plant");
+            Assert.False(WaitFor(() => valve.ValveValue == 70, 400));
 
             Click(valve, "turnOnValveToolStripMenuItem");
             Click(valve, "applyManualControlToolStripMenuItem");
-            Assert.False(WaitFor(() => valve.ValveValue == 60, 400));
+            Assert.False(WaitFor(() => valve.ValveValue == 70, 400));
             Assert.True(Field<ToolStripMenuItem>(valve, "manualControlToolStripMenuItem").Checked);
             Assert.False(Field<ToolStripMenuItem>(valve, "turnOnValveToolStripMenuItem").Enabled);
+
+            // The automatic control resumes after manual control, and its timer ends with the form
+            OnDialog<OPCConfig>(dialog => { PickTag(dialog, "Tank1", "Plant"); Click(dialog, "okButton"); });
+            Click(valve, "oPCTagConfigToolStripMenuItem");
+            Click(valve, "applyOPCConfigToolStripMenuItem");
+            Click(valve, "turnOnValveToolStripMenuItem");
+            Assert.True(WaitFor(() => valve.ValveValue == 70 && Open()));
+            Form.Dispose();
+            Assert.False(valve.StartStopHorizontalValveControl.Enabled);
         }
     }
 }
