@@ -84,6 +84,7 @@ namespace Controls.Tests
                 (barConfig, "minBarValueTextBox", "setMinBarValueButton", () => barConfig.TempMinBarValue, "Min bar value is not configured"),
                 (barConfig, "refreshTimeTextBox", "refreshTimeConfigurationButton", () => barConfig.RefreshTime, "Refresh time is not configured"),
                 (pumpConfig, "setLimitValueTextBox", "setLimitValueButton", () => pumpConfig.TempLimitValue, "Pump Limit value is not configured"),
+                (pumpConfig, "refreshTimeTextBox", "refreshTimeConfigurationButton", () => pumpConfig.RefreshTime, "Indicator of permitted value is not configured"),
                 (pipeConfig, "refreshTimeTextBox", "refreshTimeConfigurationButton", () => pipeConfig.RefreshTime, "Indicator of permitted value is not configured"),
             };
             foreach (Form dialog in new Form[] { barConfig, pumpConfig, pipeConfig })
@@ -92,10 +93,15 @@ namespace Controls.Tests
             {
                 Type(entry.dialog, entry.textBox, "25", entry.button);
                 Assert.Equal(25, entry.value());
-                Type(entry.dialog, entry.textBox, "2x5", entry.button);
-                Assert.Equal(25, entry.value());
-                Assert.Equal(entry.problem, Field<Label>(entry.dialog, "problemLabel").Text);
-                Assert.EndsWith("is not entered in a correct format", Field<Label>(entry.dialog, "causeOfProblemLabel").Text);
+                // Not a number, a number too large, and a refresh time that is not above 0
+                foreach (string badInput in entry.textBox == "refreshTimeTextBox" ? new[] { "2x5", new string('9', 400), "0" } : new[] { "2x5", new string('9', 400) })
+                {
+                    Field<Label>(entry.dialog, "problemLabel").Text = "";
+                    Type(entry.dialog, entry.textBox, badInput, entry.button);
+                    Assert.Equal(25, entry.value());
+                    Assert.Equal(entry.problem, Field<Label>(entry.dialog, "problemLabel").Text);
+                    Assert.EndsWith("is not entered in a correct format", Field<Label>(entry.dialog, "causeOfProblemLabel").Text);
+                }
             }
             // OK is enabled once a value is set, and a good value clears the error labels
             Type(barConfig, "capacityTextBox", "30", "setCapacityButton");
