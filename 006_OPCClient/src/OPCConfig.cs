@@ -29,6 +29,9 @@ namespace OPCClient
         {
             // Clears the tag (list box) if there are any tags in there already
             opcListBox.Items.Clear();
+            // A tag is picked again for the new selection
+            okButton.Enabled = false;
+            timer1.Stop();
 
             // First, check if the selected node is a node of the host (i.e. It should be the root of all the other branches).
             // If it is, all the branches of that host (node) should be removed.
@@ -51,7 +54,8 @@ namespace OPCClient
             // If the selected node is a group, then the tags contained in that group will be 'gathered'
             else if (e.Node.Level > 0)
             {
-                // Sets the instance for the opcTag group: its path below the host node
+                // Sets the instance for the opcTag host and group: the root of the node's path, and the path below it
+                opcTagConfig.Host = e.Node.FullPath.Substring(0, e.Node.FullPath.IndexOf(opcTreeView.PathSeparator));
                 opcTagConfig.Group = e.Node.FullPath.Substring(e.Node.FullPath.IndexOf(opcTreeView.PathSeparator) + 1);
                 // Gets the list of tags of the selected group
                 getTags();
@@ -91,6 +95,7 @@ namespace OPCClient
             catch(Exception exc)
             {
                 problemLabel.Text = "Error in displaying opc tag value";
+                tagValueLabel.Text = "";
                 Exception exc2 = new Exception("Choose a tag that represents a number value");
                 causeOfProblemLabel.Text = exc2.Message;
             }

@@ -15,6 +15,7 @@ namespace Controls.Tests
         [Fact]
         public void OPCConfigListsNodesGroupsAndTagsShowsTheTagValueAndReturnsTheTag()
         {
+            Environment.SetEnvironmentVariable("NETWORK_NODES", "localhost,127.0.0.1");
             OPCConfig opcConfig = new OPCConfig();
             string[] nodes = null, groups = null, rootTags = null, groupTags = null;
             string value = null, badValueProblem = null, goodValueProblem = null;
@@ -26,6 +27,10 @@ namespace Controls.Tests
                 WaitFor(() => Field<Label>(dialog, "problemLabel").Text != "");
                 badValueProblem = Field<Label>(dialog, "problemLabel").Text + " / " + Field<Label>(dialog, "causeOfProblemLabel").Text;
                 PickTag(dialog, "Pump1", "Plant", "Area");
+                // A group picked under the first node after the second node was opened is the first node's
+                tree.SelectedNode = tree.Nodes[1];
+                tree.SelectedNode = tree.Nodes[0].Nodes[0].Nodes[0];
+                Field<ListBox>(dialog, "opcListBox").SelectedItem = "Pump1";
                 rootTags = tree.Nodes[0].Nodes.Cast<TreeNode>().SelectMany(node => new[] { node.Text }.Concat(node.Nodes.Cast<TreeNode>().Select(child => child.Text))).ToArray();
                 groups = rootTags;
                 groupTags = Field<ListBox>(dialog, "opcListBox").Items.Cast<string>().ToArray();
@@ -36,7 +41,7 @@ namespace Controls.Tests
                 Click(dialog, "okButton");
             });
             Assert.Equal(DialogResult.OK, opcConfig.ShowDialog());
-            Assert.Equal(new[] { "localhost" }, nodes);
+            Assert.Equal(new[] { "localhost", "127.0.0.1" }, nodes);
             Assert.Equal(new[] { "Plant", "Area" }, groups);
             Assert.Equal(new[] { "Pump1" }, groupTags);
             Assert.Equal("Error in displaying opc tag value / Choose a tag that represents a number value", badValueProblem);
