@@ -211,9 +211,8 @@ namespace Bar
             {
                 e.Graphics.FillRectangle(forBrush, 38, barPictureBox.Height - vh + 36, barPictureBox.Width, vh);
             }
-            catch (OverflowException ocf)
+            catch (OverflowException)
             {
-                ocf = new OverflowException(); 
             }
             barPictureBox.Hide();
             backBrush.Dispose();

@@ -92,12 +92,11 @@ namespace OPCClient
                 tagValueLabel.Text = opcTagConfig.TempValue.ToString();
                 RemoveErrorDescriptionText();
             }
-            catch(Exception exc)
+            catch(Exception)
             {
                 problemLabel.Text = "Error in displaying opc tag value";
                 tagValueLabel.Text = "";
-                Exception exc2 = new Exception("Choose a tag that represents a number value");
-                causeOfProblemLabel.Text = exc2.Message;
+                causeOfProblemLabel.Text = "Choose a tag that represents a number value";
             }
         }
 
@@ -111,12 +110,9 @@ namespace OPCClient
             opcTreeView.Nodes.Clear();
             opcListBox.Items.Clear();
 
-            string network_node;
-
-            foreach (string network_node_temp in opcSystemsComponent1.GetNetworkNodes())
+            foreach (string network_node in opcSystemsComponent1.GetNetworkNodes())
             {
                 // Adds a "Node" to the opc treeview control
-                network_node = (String)network_node_temp;
                 opcTreeView.Nodes.Add(network_node);
             }
         }
@@ -125,14 +121,12 @@ namespace OPCClient
         // this function is 'called upon' to get the root from which all the groups will come from, i.e. the parent node
         private void getGroups(String parentGroup, TreeNode parentNode)
         {
-            string child_group;
             TreeNode child_node;
 
-            foreach (string child_group_temp in opcSystemsComponent1.GetGroupNames(parentGroup, opcTagConfig.Host))
+            foreach (string child_group in opcSystemsComponent1.GetGroupNames(parentGroup, opcTagConfig.Host))
             {
                 // Adds a "node" to the 'opcTreeView' object, which is the parent of all the branches that will come out
                 // from that root
-                child_group = child_group_temp;
                 child_node = parentNode.Nodes.Add(child_group);
                 getGroups(parentGroup == "" ? child_group : parentGroup + opcTreeView.PathSeparator + child_group, child_node);
             }
@@ -141,13 +135,10 @@ namespace OPCClient
         // Gets the tags from the selected group of the selected host, using a function of the 'OPCSystemsComponent' ('GetTagNames')
         private void getTags()
         {
-            string tag;
-
-            foreach (string tag_temp in opcSystemsComponent1.GetTagNames(opcTagConfig.Group, opcTagConfig.Host))
+            foreach (string tag in opcSystemsComponent1.GetTagNames(opcTagConfig.Group, opcTagConfig.Host))
             {
                 // Adds a tag to the 'opcListBox' object, which corresponds to all tags of the (selected)
                 // group of the (selected) host
-                tag = tag_temp;
                 opcListBox.Items.Add(tag);
             }
         }

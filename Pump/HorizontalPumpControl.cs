@@ -338,9 +338,8 @@ namespace Pump
             {
                 Time.Start();
             }
-            catch (NullReferenceException timerException)
+            catch (NullReferenceException)
             {
-                timerException = new NullReferenceException();
             }
         }
 
@@ -354,9 +353,8 @@ namespace Pump
             {
                 Time.Stop();
             }
-            catch (NullReferenceException timerException)
+            catch (NullReferenceException)
             {
-                timerException = new NullReferenceException();
             }
         }
 

@@ -46,11 +46,10 @@ namespace Pump
 				okButton.Enabled=true;
 				RemoveErrorDescriptionText();
 			}
-			catch(Exception ex)
+			catch(Exception)
 			{
 				problemLabel.Text="Pump Limit value is not configured";
-				ex=new FormatException("Pump Limit value is not entered in a correct format");
-                causeOfProblemLabel.Text=ex.Message;       				
+                causeOfProblemLabel.Text="Pump Limit value is not entered in a correct format";
 			}
 		}
 
@@ -60,11 +59,10 @@ namespace Pump
 			{
 				RefreshTime=int.Parse(refreshTimeTextBox.Text);
 			}
-			catch(Exception ex)
+			catch(Exception)
 			{
 				problemLabel.Text="Indicator of permitted value is not configured";
-				ex=new FormatException("Refresh time value is not entered in a correct format");
-				causeOfProblemLabel.Text=ex.Message;
+				causeOfProblemLabel.Text="Refresh time value is not entered in a correct format";
 			}
 		}
 		private void RemoveErrorDescriptionText()

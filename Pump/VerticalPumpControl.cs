@@ -329,9 +329,8 @@ namespace Pump
 			{
 				Time.Start();
 			}
-			catch(NullReferenceException ex)
+			catch(NullReferenceException)
 			{
-				ex=new System.NullReferenceException();
 			}
 			
 		}
@@ -346,9 +345,8 @@ namespace Pump
 			{
 				Time.Stop();
 			}
-			catch(NullReferenceException ex)
+			catch(NullReferenceException)
 			{
-				ex=new System.NullReferenceException();
 			}
 		}
 
